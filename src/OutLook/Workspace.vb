@@ -1,0 +1,5 @@
+Namespace Outlook
+Public Class Workspace
+
+End Class
+End Namespace
