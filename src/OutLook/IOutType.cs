@@ -1,0 +1,9 @@
+namespace OutLook
+{
+    /// <summary>
+    /// An exercise read from the exercise file (OutTInfo); nothing calls a member through it.
+    /// </summary>
+    public interface IOutType
+    {
+    }
+}
