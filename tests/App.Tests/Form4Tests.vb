@@ -10,6 +10,7 @@ Public Class Form4Tests
     ' What each modal window showed, in order: a message box's text, a mail window's title.
     Private ReadOnly Shown As New List(Of String)
     Private WithEvents Closer As New Timer With {.Interval = 50, .Enabled = True}
+    Private Opened As Outlook.Form4
 
     Public Sub New()
         WriteMail("Inbox", "Anfrage", "Eva Roth", "laden@mail.example", "2026-01-01 08:00:00", "Erste Mail")
@@ -20,6 +21,7 @@ Public Class Form4Tests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Closer.Dispose()
+        Opened?.Dispose()
         Directory.Delete(Store, True)
     End Sub
 
@@ -33,15 +35,15 @@ Public Class Form4Tests
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each window In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
             Dim message = window.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Shown.Add(If(message Is Nothing, window.Text, CStr(message?.GetValue(window))))
+            Shown.Add(If(message Is Nothing, window.Text, CStr(message.GetValue(window))))
             window.Close()
         Next
     End Sub
 
     Private Function Open() As Outlook.Form4
-        Dim form As New Outlook.Form4
-        form.Show()
-        Return form
+        Opened = New Outlook.Form4
+        Opened.Show()
+        Return Opened
     End Function
 
     Private Shared Sub Pick(list As ListView, row As Integer)
@@ -87,11 +89,11 @@ Public Class Form4Tests
     <Fact>
     Public Sub Drucken_PrintsThePickedMail()
         Dim form = Open()
-        Dim printed As New StringWriter
+        Dim printed As New StringWriter, stdout = Console.Out
         Console.SetOut(printed)
         form.ListView2.Items(1).Selected = True
         form.Button5.PerformClick()
-        Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+        Console.SetOut(stdout)
         Assert.Contains("Subject: Angebot", printed.ToString())
         Assert.EndsWith("Zweite Mail", printed.ToString().TrimEnd())
         Assert.Equal("Zweite Mail", form.RichTextBox1.Text)
