@@ -8,11 +8,8 @@ Namespace IWshRuntimeLibrary
     Public Class WshShell
         Private Target As Form
 
-        ' Activates the newest open window whose title starts with the given title; a mail item
-        ' stands for its subject, which begins its window's title.
-        Public Function AppActivate(app As Object) As Boolean
-            Dim mail = TryCast(app, Microsoft.Office.Interop.Outlook.MailItem)
-            Dim title As String = If(mail Is Nothing, CStr(app), mail.Subject)
+        ' Activates the newest open window whose title starts with the given title.
+        Public Function AppActivate(title As String) As Boolean
             Target = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Text.StartsWith(title))
             If Target IsNot Nothing Then Target.Activate()
             Return Target IsNot Nothing

@@ -49,7 +49,7 @@ Public Class Form4
         Dim strTempText1, strtemp As String
         Dim myOutlook, myNameSpace, myfolders, folder As Object
         Dim topic As String
-        Dim I As Byte = 0
+        Dim I As Integer = 0
         Dim d As Date
         Dim strMsg As String
         ListView2.View = View.Details
@@ -177,7 +177,7 @@ L0:
         End With
         ' Outlook aktivieren
         Dim WshShell = CreateObject("WScript.Shell")
-        WshShell.AppActivate(myMail)
+        WshShell.AppActivate(myMail.Subject)
         ' senden
         WshShell.SendKeys("%s")
         myMail = Nothing
@@ -222,8 +222,8 @@ L0:
             For Each Unterordner In Ordner.Folders
                 sss = sss + 1
                 Debug.Print(" " & Unterordner.Name)
-                ' adr holds indexes 0 to 100 and filling starts at 1, so only 100 subfolders fit.
-                ' Test has no error handler, so more subfolders make Load fail.
+                ' Filling starts at 1; adr grows when there are more subfolders than it holds.
+                If sss > UBound(adr) Then ReDim Preserve adr(sss)
                 adr(sss) = " " & Unterordner.Name
                 ' post rebuilds ListView2 from the Inbox once per subfolder, so after loading the
                 ' list always shows the Inbox.
@@ -241,7 +241,7 @@ L0:
         Dim strTempText1, strtemp As String
         Dim myOutlook, myNameSpace, myfolders, folder As Object
         Dim topic As String
-        Dim I As Byte = 0
+        Dim I As Integer = 0
         Dim d As Date
         Dim strMsg As String
         ListView1.View = View.Details
@@ -319,7 +319,7 @@ L0:
         Dim myOutlook, myNameSpace, myfolders, folder As Object
         Dim intCount As Integer
         Dim topic As String
-        Dim I As Byte = 0
+        Dim I As Integer = 0
         Dim d As Date
         For Each item As ListViewItem In ListView1.SelectedItems
             smvon = item.Text
@@ -364,7 +364,6 @@ L0:
             MsgBox("Application not installed!")
         End If
 
-' No error message here, so failures while looking up the item are passed over without notice.
 L0:
         If Not myOutlook Is Nothing Then
             If blnTMP = True Then
@@ -374,6 +373,9 @@ L0:
         myfolders = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
+        If Err.Number <> 0 Then
+            MsgBox("Error: " & Err.Number & " " & Err.Description)
+        End If
 
     End Sub
 
@@ -402,7 +404,7 @@ L0:
         Dim strTempText1, strtemp As String
         Dim myOutlook, myNameSpace, myfolders, folder As Object
         Dim topic As String
-        Dim I As Byte = 0
+        Dim I As Integer = 0
         Dim d As Date
         ListView2.View = View.Details
         ListView2.FullRowSelect = True
@@ -483,7 +485,7 @@ L0:
         Dim myOutlook, myNameSpace, myfolders, folder As Object
         Dim intCount As Integer
         Dim topic As String
-        Dim I As Byte = 0
+        Dim I As Integer = 0
         Dim d As Date
         ' The last selected row wins. With no row selected, the loop leaves smvon as it was.
         For Each item As ListViewItem In ListView2.SelectedItems
@@ -491,8 +493,8 @@ L0:
         Next
         On Error GoTo L0
         myOutlook = OffApp("Outlook")
-        ' Cleared before the search. For ausi 2 the text is not set again, so callers showing
-        ' merktext get the value stored by an earlier call.
+        ' Cleared before the search. For ausi 1 to 3 the found item's body is stored in merktext,
+        ' which the callers show.
         RichTextBox1.Text = ""
         If Not myOutlook Is Nothing Then
             myNameSpace = myOutlook.Session
@@ -511,14 +513,15 @@ L0:
                                     " / " & .ReceivedTime & " / " & .Body
                                 If I = smvon Then
 
-                                    ' 1 shows and stores the body, 2 opens the item, 3 stores the
-                                    ' body and prints it. Any other value takes the last branch,
-                                    ' which changes nothing visible.
+                                    ' 1 shows and stores the body, 2 stores it and opens the
+                                    ' item, 3 stores the body and prints it. Any other value
+                                    ' takes the last branch, which changes nothing visible.
                                     If ausi = 1 Then
                                         merktext = (.body)
                                         RichTextBox1.Text = (.body)
                                         Exit For
                                     ElseIf ausi = 2 Then
+                                        merktext = (.body)
                                         ' Display with 1 is modal, so this call waits until the
                                         ' opened item's window is closed.
                                         folder.display(1)
@@ -562,6 +565,9 @@ L0:
         myfolders = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
+        If Err.Number <> 0 Then
+            MsgBox("Error: " & Err.Number & " " & Err.Description)
+        End If
 
     End Sub
 

@@ -7,7 +7,8 @@ Public Class Form4Tests
     Implements IDisposable
 
     Private ReadOnly Store As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-    ' What each modal window showed, in order: a message box's text, a mail window's title.
+    ' What each modal window showed, in order: a message box's text, a mail window's title; and
+    ' the message of each error that a form's handler let through.
     Private ReadOnly Shown As New List(Of String)
     Private WithEvents Closer As New Timer With {.Interval = 50, .Enabled = True}
     Private Opened As Outlook.Form4
@@ -17,9 +18,11 @@ Public Class Form4Tests
         WriteMail("Inbox", "Angebot", "Max Kern", "laden@mail.example", "2026-01-02 09:00:00", "Zweite Mail")
         WriteMail("Sent Items", "Antwort", "Laden", "eva@mail.example", "2026-01-03 10:00:00", "Gesendet")
         Environment.SetEnvironmentVariable("OUTLOOK_STORE", Store)
+        AddHandler Application.ThreadException, AddressOf Unhandled
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.ThreadException, AddressOf Unhandled
         Closer.Dispose()
         Opened?.Dispose()
         Directory.Delete(Store, True)
@@ -30,6 +33,10 @@ Public Class Form4Tests
         Directory.CreateDirectory(dir)
         File.WriteAllText(Path.Combine(dir, time.Replace(":", "") & ".txt"),
             $"Subject: {subject}{vbLf}SenderName: {sender}{vbLf}To: {receiver}{vbLf}ReceivedTime: {time}{vbLf}{vbLf}{body}")
+    End Sub
+
+    Private Sub Unhandled(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Shown.Add(e.Exception.Message)
     End Sub
 
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
@@ -59,6 +66,35 @@ Public Class Form4Tests
     Public Sub Load_ListsTheInbox()
         Dim form = Open()
         Assert.Equal({"1|Eva Roth|Anfrage", "2|Max Kern|Angebot"}, Rows(form.ListView2))
+        Assert.Empty(Shown)
+    End Sub
+
+    <Fact>
+    Public Sub Load_ReadsAStoreWithMoreThan100Folders()
+        For n = 1 To 100
+            Directory.CreateDirectory(Path.Combine(Store, "Laden", "Ordner " & n))
+        Next
+        Assert.Equal({"1|Eva Roth|Anfrage", "2|Max Kern|Angebot"}, Rows(Open().ListView2))
+        Assert.Empty(Shown)
+    End Sub
+
+    <Fact>
+    Public Sub MoreThan255Mails_AreAllListedAndShown()
+        For n = 1 To 255
+            Dim time = New Date(2026, 2, 1).AddMinutes(n).ToString("yyyy-MM-dd HH:mm:ss")
+            WriteMail("Inbox", "Mail " & n, "Ida Sand", "laden@mail.example", time, "Text " & n)
+            WriteMail("Sent Items", "Mail " & n, "Laden", "ida@mail.example", time, "Text " & n)
+        Next
+        Dim form = Open()
+        Assert.Equal(257, form.ListView2.Items.Count)
+        form.Button7.PerformClick()
+        Assert.Equal("257|Ida Sand|Mail 255", Rows(form.ListView2).Last())
+        Pick(form.ListView2, 256)
+        Assert.Equal("Text 255", form.RichTextBox1.Text)
+        form.Button2.PerformClick()
+        Assert.Equal("256|ida@mail.example|Mail 255", Rows(form.ListView1).Last())
+        Pick(form.ListView1, 255)
+        Assert.Equal("Text 255", form.RichTextBox2.Text)
         Assert.Empty(Shown)
     End Sub
 
