@@ -35,7 +35,7 @@ namespace OutLook
                     }
                     break;
                 default:
-                    if (ReceiveMail != null && WriteMail != null)
+                    if (WriteMail != null)
                     {
                         WriteMail(o, new EventArgs());
                     }

@@ -430,7 +430,7 @@ namespace OutLook
                         {
                             string filename;
                             filename = openFileDialog1.FileName;
-                            filename = filename.Substring(filename.LastIndexOf(@"/") + 1);
+                            filename = filename.Substring(filename.LastIndexOfAny(new char[] { '/', '\\' }) + 1);
                             textBoxAttachment.Text += (filename + ",");
                         }
                     }
@@ -453,12 +453,12 @@ namespace OutLook
                 }
                 case "回复": {
                     textBoxFirstReceiver.Text = outForm.receiver;
-                    textBoxFirstReceiver.Text += outForm.CC;
                     textBoxAbout.Text = "Re:" + outForm.Title;
                     break;
                 }
                 case "答复所有人": {
                     textBoxFirstReceiver.Text = outForm.receiver;
+                    textBoxSecondReceiver.Text = outForm.CC;
                     textBoxAbout.Text = "Re:" + outForm.Title;
                     break;
                 }

@@ -15,18 +15,17 @@ namespace OutLook.Tests
         }
 
         [Fact]
-        public void StartMenu_RaisesReceiveMail_AndWriteMailOnlyWhenBothAreHandled()
+        public void StartMenu_RaisesReceiveMail_AndWriteMailEachOnItsOwn()
         {
             StartMenu menu = new StartMenu();
             PictureBox newMail = Ui.Field<PictureBox>(menu, "picNew");
             List<object> raised = new List<object>();
             menu.WriteMail = (o, e) => raised.Add(o);
             Ui.Click(newMail);
-            Assert.Empty(raised);
+            Assert.Equal(new object[] { newMail }, raised);
             menu.ReceiveMail = (o, e) => raised.Add(o);
             Ui.Click(Ui.Field<PictureBox>(menu, "picSendReceive"));
-            Ui.Click(newMail);
-            Assert.Equal(new object[] { menu, newMail }, raised);
+            Assert.Equal(new object[] { newMail, menu }, raised);
         }
 
         [Fact]

@@ -55,15 +55,15 @@ namespace OutLook.Tests
         }
 
         [Theory]
-        [InlineData("转发", "", "FW:会议通知", "明天开会")]
-        [InlineData("回复", "s@mail.examplecc@mail.example", "Re:会议通知", "")]
-        [InlineData("答复所有人", "s@mail.example", "Re:会议通知", "")]
-        [InlineData(null, "", "", "")]
-        public void Load_PrefillsByKind(string kind, string to, string subject, string body)
+        [InlineData("转发", "", "", "FW:会议通知", "明天开会")]
+        [InlineData("回复", "s@mail.example", "", "Re:会议通知", "")]
+        [InlineData("答复所有人", "s@mail.example", "cc@mail.example", "Re:会议通知", "")]
+        [InlineData(null, "", "", "", "")]
+        public void Load_PrefillsByKind(string kind, string to, string cc, string subject, string body)
         {
             WriteEmail form = Open(kind);
-            Assert.Equal(new[] { to, subject, body }, new[] {
-                Ui.Field<TextBox>(form, "textBoxFirstReceiver").Text, Ui.Field<TextBox>(form, "textBoxAbout").Text, Ui.Field<TextBox>(form, "textBoxContent").Text });
+            Assert.Equal(new[] { to, cc, subject, body }, new[] { Ui.Field<TextBox>(form, "textBoxFirstReceiver").Text,
+                Ui.Field<TextBox>(form, "textBoxSecondReceiver").Text, Ui.Field<TextBox>(form, "textBoxAbout").Text, Ui.Field<TextBox>(form, "textBoxContent").Text });
             form.Close();
         }
 
