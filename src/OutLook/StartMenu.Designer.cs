@@ -56,9 +56,9 @@ namespace OutLook
             this.picReceive.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
             this.picReceive.TabIndex = 0;
             this.picReceive.TabStop = false;
-            this.picReceive.MouseLeave += new System.EventHandler(this.MouseLeave);
-            this.picReceive.MouseMove += new System.Windows.Forms.MouseEventHandler(this.MouseMove);
-            this.picReceive.Click += new System.EventHandler(this.Click);
+            this.picReceive.MouseLeave += new System.EventHandler(this.Button_MouseLeave);
+            this.picReceive.MouseMove += new System.Windows.Forms.MouseEventHandler(this.Button_MouseMove);
+            this.picReceive.Click += new System.EventHandler(this.Button_Click);
             // 
             // picMark
             // 
@@ -70,9 +70,9 @@ namespace OutLook
             this.picMark.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
             this.picMark.TabIndex = 0;
             this.picMark.TabStop = false;
-            this.picMark.MouseLeave += new System.EventHandler(this.MouseLeave);
-            this.picMark.MouseMove += new System.Windows.Forms.MouseEventHandler(this.MouseMove);
-            this.picMark.Click += new System.EventHandler(this.Click);
+            this.picMark.MouseLeave += new System.EventHandler(this.Button_MouseLeave);
+            this.picMark.MouseMove += new System.Windows.Forms.MouseEventHandler(this.Button_MouseMove);
+            this.picMark.Click += new System.EventHandler(this.Button_Click);
             // 
             // picTypeMail
             // 
@@ -84,9 +84,9 @@ namespace OutLook
             this.picTypeMail.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
             this.picTypeMail.TabIndex = 0;
             this.picTypeMail.TabStop = false;
-            this.picTypeMail.MouseLeave += new System.EventHandler(this.MouseLeave);
-            this.picTypeMail.MouseMove += new System.Windows.Forms.MouseEventHandler(this.MouseMove);
-            this.picTypeMail.Click += new System.EventHandler(this.Click);
+            this.picTypeMail.MouseLeave += new System.EventHandler(this.Button_MouseLeave);
+            this.picTypeMail.MouseMove += new System.Windows.Forms.MouseEventHandler(this.Button_MouseMove);
+            this.picTypeMail.Click += new System.EventHandler(this.Button_Click);
             // 
             // picSendReceive
             // 
@@ -97,9 +97,9 @@ namespace OutLook
             this.picSendReceive.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
             this.picSendReceive.TabIndex = 0;
             this.picSendReceive.TabStop = false;
-            this.picSendReceive.MouseLeave += new System.EventHandler(this.MouseLeave);
-            this.picSendReceive.MouseMove += new System.Windows.Forms.MouseEventHandler(this.MouseMove);
-            this.picSendReceive.Click += new System.EventHandler(this.Click);
+            this.picSendReceive.MouseLeave += new System.EventHandler(this.Button_MouseLeave);
+            this.picSendReceive.MouseMove += new System.Windows.Forms.MouseEventHandler(this.Button_MouseMove);
+            this.picSendReceive.Click += new System.EventHandler(this.Button_Click);
             // 
             // picReply
             // 
@@ -110,9 +110,9 @@ namespace OutLook
             this.picReply.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
             this.picReply.TabIndex = 0;
             this.picReply.TabStop = false;
-            this.picReply.MouseLeave += new System.EventHandler(this.MouseLeave);
-            this.picReply.MouseMove += new System.Windows.Forms.MouseEventHandler(this.MouseMove);
-            this.picReply.Click += new System.EventHandler(this.Click);
+            this.picReply.MouseLeave += new System.EventHandler(this.Button_MouseLeave);
+            this.picReply.MouseMove += new System.Windows.Forms.MouseEventHandler(this.Button_MouseMove);
+            this.picReply.Click += new System.EventHandler(this.Button_Click);
             // 
             // picNew
             // 
@@ -123,9 +123,9 @@ namespace OutLook
             this.picNew.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
             this.picNew.TabIndex = 0;
             this.picNew.TabStop = false;
-            this.picNew.MouseLeave += new System.EventHandler(this.MouseLeave);
-            this.picNew.MouseMove += new System.Windows.Forms.MouseEventHandler(this.MouseMove);
-            this.picNew.Click += new System.EventHandler(this.Click);
+            this.picNew.MouseLeave += new System.EventHandler(this.Button_MouseLeave);
+            this.picNew.MouseMove += new System.Windows.Forms.MouseEventHandler(this.Button_MouseMove);
+            this.picNew.Click += new System.EventHandler(this.Button_Click);
             // 
             // StartMenu
             // 

@@ -20,11 +20,10 @@ namespace OutLook
         /// control there needs the same change here. The handler is wired only to PictureBoxes, so
         /// p is never null.
         /// </summary>
-        private void Click(object o, EventArgs t)
+        private void Button_Click(object o, EventArgs t)
         {
             PictureBox p = o as PictureBox;
-            string s = p.Name;
-            switch (s)
+            switch (p.Name)
             {
                 case "ebXLALXedE":
                     if (ReceiveMail != null)
@@ -48,7 +47,7 @@ namespace OutLook
         /// Each button gets back its designer Image. Buttons with no designer Image are cleared to
         /// null, which shows the panel background.
         /// </summary>
-        private void MouseLeave(object o, EventArgs t)
+        private void Button_MouseLeave(object o, EventArgs t)
         {
             PictureBox p = o as PictureBox;
             switch (p.Name)
@@ -79,7 +78,7 @@ namespace OutLook
         /// <summary>
         /// Runs on every pointer move over a button, so the hover image is set again each time.
         /// </summary>
-        private void MouseMove(object o, MouseEventArgs t)
+        private void Button_MouseMove(object o, MouseEventArgs t)
         {
             PictureBox p = o as PictureBox;
             switch (p.Name)
