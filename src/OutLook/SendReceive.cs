@@ -23,7 +23,7 @@ namespace OutLook
         /// </summary>
         public EventHandler ReceiveMail;
 
-        private void picReceive_MouseLeave(object sender, EventArgs e)
+        private void pictureBox1_MouseLeave(object sender, EventArgs e)
         {
             // Clearing the hover image lets the control's background button image show again.
             this.pictureBox1.Image = null;
