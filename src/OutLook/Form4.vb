@@ -47,7 +47,7 @@ Public Class Form4
 
         Dim strTempText As String
         Dim strTempText1, strtemp As String
-        Dim myOutlook, myNameSpace, myfolders, folder As Object
+        Dim myOutlook, myNameSpace, myFolder, mail As Object
         Dim topic As String
         Dim I As Integer = 0
         Dim d As Date
@@ -73,14 +73,14 @@ Public Class Form4
         If Not myOutlook Is Nothing Then
             myNameSpace = myOutlook.Session
             ' 6 is the default Inbox folder in the Outlook folder enumeration.
-            myfolders = myNameSpace.GetDefaultFolder(6)
-            strMsg = myfolders.Items.Count
-            If myfolders.Items.Count > 0 Then
+            myFolder = myNameSpace.GetDefaultFolder(6)
+            strMsg = myFolder.Items.Count
+            If myFolder.Items.Count > 0 Then
                 ' Starting value lies below any real received time, so the first item is always
                 ' counted.
                 d = "01.01.1900 00:00:00"
-                For Each folder In myfolders.Items
-                    With folder
+                For Each mail In myFolder.Items
+                    With mail
                         ' "*" matches any subject, so only the ReceivedTime test filters items.
                         If .Subject Like "*" Then
                             If .ReceivedTime > d Then
@@ -105,7 +105,7 @@ Public Class Form4
                 If d <> "01.01.1900 00:00:00" Then
                 End If
             Else
-                MsgBox("There are " & myfolders.Items.Count & " message(s) in your inbox.")
+                MsgBox("There are " & myFolder.Items.Count & " message(s) in your inbox.")
             End If
         Else
             MsgBox("Application not installed!")
@@ -117,7 +117,7 @@ L0:
             ' open stays running. blnTMP is a form field shared by every caller.
             If blnTMP = True Then myOutlook.Quit : blnTMP = False
         End If
-        myfolders = Nothing
+        myFolder = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
         If Err.Number <> 0 Then
@@ -239,7 +239,7 @@ L0:
         ' gesendete mails
         Dim strTempText As String
         Dim strTempText1, strtemp As String
-        Dim myOutlook, myNameSpace, myfolders, folder As Object
+        Dim myOutlook, myNameSpace, myFolder, mail As Object
         Dim topic As String
         Dim I As Integer = 0
         Dim d As Date
@@ -266,12 +266,12 @@ L0:
             myNameSpace = myOutlook.Session
             ' 5 is the default Sent Items folder. The "An" column shows .To, and the date column
             ' still shows ReceivedTime.
-            myfolders = myNameSpace.GetDefaultFolder(5)
-            strMsg = myfolders.Items.Count
-            If myfolders.Items.Count > 0 Then
+            myFolder = myNameSpace.GetDefaultFolder(5)
+            strMsg = myFolder.Items.Count
+            If myFolder.Items.Count > 0 Then
                 d = "01.01.1900 00:00:00"
-                For Each folder In myfolders.Items
-                    With folder
+                For Each mail In myFolder.Items
+                    With mail
                         If .Subject Like "*" Then
                             If .ReceivedTime > d Then
                                 I = I + 1
@@ -295,7 +295,7 @@ L0:
                 If d <> "01.01.1900 00:00:00" Then
                 End If
             Else
-                MsgBox("There are " & myfolders.Items.Count & " message(s) in your inbox.")
+                MsgBox("There are " & myFolder.Items.Count & " message(s) in your inbox.")
             End If
         Else
             MsgBox("Application not installed!")
@@ -304,7 +304,7 @@ L0:
         If Not myOutlook Is Nothing Then
             If blnTMP = True Then myOutlook.Quit : blnTMP = False
         End If
-        myfolders = Nothing
+        myFolder = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
         If Err.Number <> 0 Then
@@ -316,7 +316,7 @@ L0:
         ' gesendete mails
         Dim strTempText As String
         Dim strTempText1, strtemp As String
-        Dim myOutlook, myNameSpace, myfolders, folder As Object
+        Dim myOutlook, myNameSpace, myFolder, mail As Object
         Dim intCount As Integer
         Dim topic As String
         Dim I As Integer = 0
@@ -330,12 +330,12 @@ L0:
         RichTextBox2.Text = ""
         If Not myOutlook Is Nothing Then
             myNameSpace = myOutlook.Session
-            myfolders = myNameSpace.GetDefaultFolder(5)
-            intCount = myfolders.Items.Count
-            If myfolders.Items.Count > 0 Then
+            myFolder = myNameSpace.GetDefaultFolder(5)
+            intCount = myFolder.Items.Count
+            If myFolder.Items.Count > 0 Then
                 d = "01.01.1900 00:00:00"
-                For Each folder In myfolders.Items
-                    With folder
+                For Each mail In myFolder.Items
+                    With mail
                         If .Subject Like "*" Then
                             If .ReceivedTime > d Then
                                 I = I + 1
@@ -358,7 +358,7 @@ L0:
                 If d <> "01.01.1900 00:00:00" Then
                 End If
             Else
-                MsgBox("There are " & myfolders.Items.Count & " message(s) in your inbox.")
+                MsgBox("There are " & myFolder.Items.Count & " message(s) in your inbox.")
             End If
         Else
             MsgBox("Application not installed!")
@@ -370,7 +370,7 @@ L0:
                 blnTMP = False
             End If
         End If
-        myfolders = Nothing
+        myFolder = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
         If Err.Number <> 0 Then
@@ -402,7 +402,7 @@ L0:
     Private Sub post()
         Dim strTempText As String
         Dim strTempText1, strtemp As String
-        Dim myOutlook, myNameSpace, myfolders, folder As Object
+        Dim myOutlook, myNameSpace, myFolder, mail As Object
         Dim topic As String
         Dim I As Integer = 0
         Dim d As Date
@@ -426,11 +426,11 @@ L0:
 
         If Not myOutlook Is Nothing Then
             myNameSpace = myOutlook.Session
-            myfolders = myNameSpace.GetDefaultFolder(6)
-            If myfolders.Items.Count > 0 Then
+            myFolder = myNameSpace.GetDefaultFolder(6)
+            If myFolder.Items.Count > 0 Then
                 d = "01.01.1900 00:00:00"
-                For Each folder In myfolders.Items
-                    With folder
+                For Each mail In myFolder.Items
+                    With mail
                         If .Subject Like "*" Then
                             If .ReceivedTime > d Then
                                 I = I + 1
@@ -454,7 +454,7 @@ L0:
                 If d <> "01.01.1900 00:00:00" Then
                 End If
             Else
-                MsgBox("There are " & myfolders.Items.Count & " message(s) in your inbox.")
+                MsgBox("There are " & myFolder.Items.Count & " message(s) in your inbox.")
             End If
         Else
             MsgBox("Application not installed!")
@@ -463,7 +463,7 @@ L0:
         If Not myOutlook Is Nothing Then
             If blnTMP = True Then myOutlook.Quit : blnTMP = False
         End If
-        myfolders = Nothing
+        myFolder = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
         If Err.Number <> 0 Then
@@ -482,7 +482,7 @@ L0:
         ' empfangene mails
         Dim strTempText As String
         Dim strTempText1, strtemp As String
-        Dim myOutlook, myNameSpace, myfolders, folder As Object
+        Dim myOutlook, myNameSpace, myFolder, mail As Object
         Dim intCount As Integer
         Dim topic As String
         Dim I As Integer = 0
@@ -498,12 +498,12 @@ L0:
         RichTextBox1.Text = ""
         If Not myOutlook Is Nothing Then
             myNameSpace = myOutlook.Session
-            myfolders = myNameSpace.GetDefaultFolder(6)
-            intCount = myfolders.Items.Count
-            If myfolders.Items.Count > 0 Then
+            myFolder = myNameSpace.GetDefaultFolder(6)
+            intCount = myFolder.Items.Count
+            If myFolder.Items.Count > 0 Then
                 d = "01.01.1900 00:00:00"
-                For Each folder In myfolders.Items
-                    With folder
+                For Each mail In myFolder.Items
+                    With mail
                         If .Subject Like "*" Then
                             If .ReceivedTime > d Then
                                 I = I + 1
@@ -524,13 +524,13 @@ L0:
                                         merktext = (.body)
                                         ' Display with 1 is modal, so this call waits until the
                                         ' opened item's window is closed.
-                                        folder.display(1)
+                                        mail.display(1)
                                         Exit For
                                     ElseIf ausi = 3 Then
                                         ' Stored so the caller can also show the printed text in
                                         ' RichTextBox1.
                                         merktext = (.body)
-                                        folder.PrintOut()
+                                        mail.PrintOut()
                                         Exit For
                                     Else
                                         strtemp = .senderemailaddress
@@ -548,7 +548,7 @@ L0:
                 If d <> "01.01.1900 00:00:00" Then
                 End If
             Else
-                MsgBox("There are " & myfolders.Items.Count & " message(s) in your inbox.")
+                MsgBox("There are " & myFolder.Items.Count & " message(s) in your inbox.")
             End If
         Else
             MsgBox("Application not installed!")
@@ -562,7 +562,7 @@ L0:
                 blnTMP = False
             End If
         End If
-        myfolders = Nothing
+        myFolder = Nothing
         myNameSpace = Nothing
         myOutlook = Nothing
         If Err.Number <> 0 Then
