@@ -41,7 +41,7 @@ namespace OutLook
             FileName = s[6];
             NewFileName = s[7];
             // An empty ninth field gives 0; other non-integer text throws FormatException.
-            Flags = "" == s[8].ToString() ? 0:Convert.ToInt32(s[8]);
+            Flags = "" == s[8] ? 0:Convert.ToInt32(s[8]);
             Errors = s[9].Split(',');
             points = s[10].Split(',');
             UserErrorTips=new List<string>();
@@ -57,13 +57,13 @@ namespace OutLook
 
         public float GetScore()
         {
-            float _s = 0;
-            foreach (string _i in UserScore)
+            float score = 0;
+            foreach (string mark in UserScore)
             {
                 // Each mark must parse as an integer, or FormatException is thrown.
-                _s += Convert.ToInt32(_i);
+                score += Convert.ToInt32(mark);
             }
-            return _s;
+            return score;
         }
         public List<string> GetErrorTips()
         {
