@@ -48,20 +48,20 @@ namespace MapiWrapper
 		/// Copies nothing; the null test and the call read the event field separately, so handlers
 		/// should not be removed on another thread while this runs.
 		/// </summary>
-		protected void raise_Status(MapiEvent i1)
+		protected void raise_Status(MapiEvent mevent)
 		{
 			if(Status!=null)
 			{
-				Status(i1);
+				Status(mevent);
 			}
 		}
 
 		public event MapiLibrary.Log.LogHandler LogEvent;
-		protected void raise_LogEvent(string i1, MapiLibrary.Log.ESeverity i2, string i3)
+		protected void raise_LogEvent(string category, MapiLibrary.Log.ESeverity severity, string text)
 		{
 			if(LogEvent!=null)
 			{
-				LogEvent(i1, i2, i3);
+				LogEvent(category, severity, text);
 			}
 		}
 
@@ -203,9 +203,7 @@ namespace MapiWrapper
 		/// </summary>
 		public System.Collections.ArrayList GetFolderCollection() 
 		{
-			System.Collections.ArrayList folders = null;
-			folders = new System.Collections.ArrayList(m_pFolders.GetCollection);
-			return folders;
+			return new System.Collections.ArrayList(m_pFolders.GetCollection);
 		}
 
 		public bool GetContents(Component iComponent)
@@ -222,9 +220,7 @@ namespace MapiWrapper
 
 		public System.Collections.ArrayList GetContactsCollection() 
 		{
-			System.Collections.ArrayList folders = null;
-			folders = new System.Collections.ArrayList(m_pContacts.GetCollection);
-			return folders;
+			return new System.Collections.ArrayList(m_pContacts.GetCollection);
 		}
 
 		public bool ReadContact(ContactItem contact)
