@@ -56,12 +56,10 @@ Public Class Form4
         ListView2.FullRowSelect = True
         ListView2.Items.Clear()
         ListView2.Columns.Clear()
-        Dim varA As System.Windows.Forms.ListView.ColumnHeaderCollection = ListView2.Columns  ' Spalten
-        varA.Add("Nr")
-        varA.Add("Von")
-        varA.Add("Betr.")
-        varA.Add("Datum")
-        varA = Nothing
+        ListView2.Columns.Add("Nr")
+        ListView2.Columns.Add("Von")
+        ListView2.Columns.Add("Betr.")
+        ListView2.Columns.Add("Datum")
         ListView2.Columns(0).Width = 30
         ListView2.Columns(1).Width = 250
         ListView2.Columns(2).Width = 485
@@ -248,12 +246,10 @@ L0:
         ListView1.FullRowSelect = True
         ListView1.Items.Clear()
         ListView1.Columns.Clear()
-        Dim varA As System.Windows.Forms.ListView.ColumnHeaderCollection = ListView1.Columns  ' Spalten
-        varA.Add("Nr")
-        varA.Add("An")
-        varA.Add("Betr.")
-        varA.Add("Datum")
-        varA = Nothing
+        ListView1.Columns.Add("Nr")
+        ListView1.Columns.Add("An")
+        ListView1.Columns.Add("Betr.")
+        ListView1.Columns.Add("Datum")
         ListView1.Columns(0).Width = 30
         ListView1.Columns(1).Width = 250
         ListView1.Columns(2).Width = 485
@@ -410,12 +406,10 @@ L0:
         ListView2.FullRowSelect = True
         ListView2.Items.Clear()
         ListView2.Columns.Clear()
-        Dim varA As System.Windows.Forms.ListView.ColumnHeaderCollection = ListView2.Columns  ' Spalten
-        varA.Add("Nr")
-        varA.Add("Von")
-        varA.Add("Betr.")
-        varA.Add("Datum")
-        varA = Nothing
+        ListView2.Columns.Add("Nr")
+        ListView2.Columns.Add("Von")
+        ListView2.Columns.Add("Betr.")
+        ListView2.Columns.Add("Datum")
         ListView2.Columns(0).Width = 30
         ListView2.Columns(1).Width = 250
         ListView2.Columns(2).Width = 485
